@@ -1,0 +1,3 @@
+Public Class Dialog1
+    Public Simple As Boolean 'accept every program running now.
+End Class

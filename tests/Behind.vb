@@ -1,0 +1,91 @@
+Imports System.Reflection
+
+'Form1_Load ends the program at its expiry check (Checkdate). The tests build Form1, never show it
+'or raise Load, and run what Load runs after that check, in Load's order, through Form1's members.
+Public MustInherit Class Behind
+    Implements IDisposable
+    Protected ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
+    Protected Const Settings As String = "SOFTWARE\APPLICATION FIREWALL"
+    Protected Const RunKey As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Run"
+    Protected f As Form1
+    Protected Children As New List(Of System.Diagnostics.Process)
+    Private ReadOnly threads As New List(Of Threading.Thread)
+
+    Public Sub New()
+        For Each name In {"processes.txt", "windowsnames.txt", "paths.txt", "denied.txt"}
+            IO.File.Delete(Folder & name)
+        Next
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(Settings, False)
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RunKey).DeleteValue("Application Firewall", False)
+    End Sub
+
+    Protected Sub Invoke(ByVal name As String, ParamArray args() As Object)
+        GetType(Form1).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, args)
+    End Sub
+
+    'Clicks OK or Cancel on the first-run question (Dialog1) whenever it shows.
+    Protected Sub AnswerFirstRun(ByVal answer As DialogResult)
+        AddHandler Dialog1.Shown, Sub() If answer = DialogResult.OK Then Dialog1.OK_Button.PerformClick() Else Dialog1.Cancel_Button.PerformClick()
+    End Sub
+
+    'What Form1_Load does after Checkdate; the threads only when the test asks for them.
+    Protected Sub StartUp(Optional ByVal firstRun As DialogResult = DialogResult.Cancel, Optional ByVal withThreads As Boolean = False)
+        My.Forms.Form1 = Nothing
+        My.Forms.Dialog1 = Nothing
+        f = Form1
+        AnswerFirstRun(firstRun)
+        f.completepathname = "Empty"
+        For Each name In {"processes.txt", "windowsnames.txt", "paths.txt", "denied.txt"}
+            Dim w As New IO.StreamWriter(Folder & name, True) : w.Close()
+        Next
+        AddHandler f.AcceptListView.ColumnClick, DirectCast([Delegate].CreateDelegate(GetType(ColumnClickEventHandler), f, "AcceptListView_ColumnClick"), ColumnClickEventHandler)
+        f.systemaccepts.Add(System.Diagnostics.Process.GetCurrentProcess.ProcessName)
+        Invoke("syser")
+        f.pb1.Image = My.Resources.ApplicationFirewallNewLaunching.ToBitmap
+        f.procount()
+        Invoke("CheckSettings")
+        f.simple()
+        If withThreads Then
+            For Each name In {"warning", "alerting"}
+                threads.Add(New Threading.Thread(DirectCast([Delegate].CreateDelegate(GetType(Threading.ThreadStart), f, name), Threading.ThreadStart)))
+            Next
+            threads.Add(f.reeper)
+        End If
+        Invoke("CheckRun")
+        For Each t In threads
+            t.IsBackground = True
+            t.Start()
+        Next
+    End Sub
+
+    'Starts a copy of sleep under a name of the test's own, as a new program the user runs.
+    Protected Function Run(ByVal name As String) As System.Diagnostics.Process
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), name) 'Mono names the process after the file.
+        If Not IO.File.Exists(path) Then IO.File.Copy("/bin/sleep", path)
+        Dim p = System.Diagnostics.Process.Start(path, "300")
+        Children.Add(p)
+        Return p
+    End Function
+
+    'Waits up to ten seconds for a condition that another thread makes true.
+    Protected Shared Function Within(ByVal condition As Func(Of Boolean)) As Boolean
+        For i = 1 To 100
+            If condition() Then Return True
+            Threading.Thread.Sleep(100)
+        Next
+        Return condition()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If f IsNot Nothing Then f.exitme = True
+        For Each t In threads
+            t.Abort()
+        Next
+        For Each p In Children
+            If Not p.HasExited Then p.Kill()
+        Next
+        If f IsNot Nothing Then f.Dispose()
+        GC.Collect() 'finalizes Mono's leftover tray windows while the display is still there.
+        GC.WaitForPendingFinalizers()
+    End Sub
+End Class
