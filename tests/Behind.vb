@@ -84,8 +84,9 @@ Public MustInherit Class Behind
         For Each p In Children
             If Not p.HasExited Then p.Kill()
         Next
-        If f IsNot Nothing Then f.Dispose()
-        GC.Collect() 'finalizes Mono's leftover tray windows while the display is still there.
-        GC.WaitForPendingFinalizers()
+        If f IsNot Nothing Then
+            f.NotifyIcon1.Dispose() 'Mono's NotifyIcon does not join the form's components.
+            f.Dispose()
+        End If
     End Sub
 End Class
