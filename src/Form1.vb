@@ -296,7 +296,6 @@ offwait:
                         If Form3.ShowDialog() = DialogResult.Yes Then
                             Form2.Dispose()
                             Form3.Dispose()
-                            alertmode = False
                             Timer1.Enabled = False
                             Dim b As New Bitmap(ImageList1.Images(2))
                             NotifyIcon1.Icon = Drawing.Icon.FromHandle(b.GetHicon)

@@ -56,12 +56,13 @@ Public MustInherit Class Behind
             t.IsBackground = True
             t.Start()
         Next
+        If withThreads Then Within(Function() f.readyforalertmode) 'the monitor has seen what runs now.
     End Sub
 
     'Starts a copy of sleep under a name of the test's own, as a new program the user runs.
     Protected Function Run(ByVal name As String) As System.Diagnostics.Process
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), name) 'Mono names the process after the file.
-        If Not IO.File.Exists(path) Then IO.File.Copy("/bin/sleep", path)
+        IO.File.Copy("/bin/sleep", path, True)
         Dim p = System.Diagnostics.Process.Start(path, "300")
         Children.Add(p)
         Return p

@@ -1,0 +1,124 @@
+Public Class MonitorTests
+    Inherits Behind
+
+    'Waits for the monitor's warning (Form3, over Form2) and answers it as a user would.
+    Private Function Answer(ByVal allow As Boolean, Optional ByVal beforeAnswer As Action(Of Form3) = Nothing) As Form3
+        Dim warning As Form3 = Nothing
+        Assert.True(Within(Function()
+                               warning = Application.OpenForms.OfType(Of Form3)().FirstOrDefault(Function(w) w.Visible)
+                               Return warning IsNot Nothing
+                           End Function), "no warning")
+        Assert.True(Application.OpenForms.OfType(Of Form2)().Any())
+        If beforeAnswer IsNot Nothing Then beforeAnswer(warning)
+        Dim button As Button = If(allow, warning.allowBtn, warning.denyBtn)
+        warning.Invoke(Sub() button.PerformClick())
+        Return warning
+    End Function
+
+    Private Function Denied() As String
+        Return IO.File.ReadAllText(Folder & "denied.txt")
+    End Function
+
+    <Fact>
+    Public Sub DenyKillsAndLogsTheNewProcess()
+        StartUp(withThreads:=True)
+        Dim p = Run("afwdenied")
+        Dim shown As String = Nothing
+        Answer(False, Sub(w) shown = w.idLabel.Text & " " & w.varpass.Text)
+        Assert.Equal(p.Id & " afwdenied", shown)
+        Assert.True(Within(Function() Denied().Contains(" afwdenied attempted to run.(Killed)")))
+        Assert.True(p.HasExited)
+        Assert.True(Within(Function() f.denylistView.Items.Count = 1))
+        Assert.DoesNotContain("afwdenied", IO.File.ReadAllText(Folder & "processes.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub AllowAddsTheProcessAndRelaunchesIt()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "afwallowed")
+        Dim relaunched As String = path & ".relaunched"
+        IO.File.Delete(relaunched)
+        IO.File.WriteAllText(path & ".sh", "#!/bin/sh" & vbLf & "touch " & relaunched & vbLf)
+        System.Diagnostics.Process.Start("chmod", "+x " & path & ".sh").WaitForExit()
+        StartUp(withThreads:=True)
+        f.LaunchBox.Checked = True
+        Dim p = Run("afwallowed")
+        Answer(True, Sub(w) 'the program that runs again at that path leaves a mark.
+                         IO.File.Delete(path)
+                         IO.File.Move(path & ".sh", path)
+                     End Sub)
+        Assert.True(Within(Function() IO.File.ReadAllText(Folder & "processes.txt").Contains("afwallowed")))
+        Assert.True(Within(Function() f.AcceptListView.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = "afwallowed")))
+        Assert.Contains(path, IO.File.ReadAllLines(Folder & "paths.txt"))
+        Assert.Equal("Process afwallowed added to Accepts List.", f.NotifyIcon1.BalloonTipText)
+        Assert.True(p.HasExited, "killed before asking")
+        Assert.True(Within(Function() IO.File.Exists(relaunched)), "relaunched")
+        IO.File.Delete(path)
+    End Sub
+
+    <Fact>
+    Public Sub WhileWarningOthersAreKilledAndTheWarningAlerts()
+        Dim sound As String = IO.Path.Combine(IO.Path.GetTempPath(), "afwsound.raw")
+        Dim recorder As String = sound & ".conf" 'ALSA's null device, noting each time the sound is played.
+        IO.File.WriteAllText(recorder, "pcm.!default { type file; slave.pcm ""null""; file """ & sound & """; format ""raw"" }" & vbLf & "pcm.null { type null }" & vbLf)
+        Dim alsa As String = Environment.GetEnvironmentVariable("ALSA_CONFIG_PATH")
+        Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", recorder)
+        StartUp(withThreads:=True)
+        Run("afwfirst")
+        Answer(False, Sub(w)
+                          Dim other = Run("afwsecond")
+                          Assert.True(Within(Function() Denied().Contains(" afwsecond attempted to run.(Killed)")))
+                          Assert.True(other.HasExited)
+                          Assert.True(f.Timer1.Enabled)
+                          Assert.True(Within(Function() f.freecount = 1) AndAlso Within(Function() f.freecount = 0), "no blinking")
+                          IO.File.Delete(sound)
+                          Assert.True(Within(Function() IO.File.Exists(sound)), "no sound")
+                          f.soundBox.Checked = True
+                          Threading.Thread.Sleep(1500)
+                          IO.File.Delete(sound)
+                          Threading.Thread.Sleep(2500)
+                          Assert.False(IO.File.Exists(sound), "sound while disabled")
+                      End Sub)
+        Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", alsa)
+    End Sub
+
+    <Fact>
+    Public Sub StrictRulesKillAtOnce()
+        StartUp(withThreads:=True)
+        f.strictBox.Checked = True
+        Dim p = Run("afwstrict")
+        Assert.True(Within(Function() Denied().Contains(" afwstrict attempted to run.(Killed)")))
+        Assert.True(p.HasExited)
+        Assert.Equal("Process afwstrict attempted to run.", f.NotifyIcon1.BalloonTipText)
+        Assert.EndsWith(" afwstrict attempted to run.(Killed)", f.denylistView.Items(0).Text)
+        Assert.False(Application.OpenForms.OfType(Of Form3)().Any(Function(w) w.Visible))
+    End Sub
+
+    <Fact>
+    Public Sub BrowsingTurnsStrictModeOnAndOff()
+        IO.File.WriteAllLines(Folder & "processes.txt", {"firefox"})
+        StartUp(withThreads:=True)
+        f.webnemail.Add("firefox") 'as Load lists it
+        f.browseBox.Checked = True
+        Dim browser = Run("firefox")
+        Assert.True(Within(Function() f.NotifyIcon1.BalloonTipText = "Auto Entering Strict Mode"))
+        Assert.True(f.strictmode)
+        browser.Kill()
+        Assert.True(Within(Function() f.NotifyIcon1.BalloonTipText = "Auto Exiting Strict Mode"))
+        Assert.False(f.strictmode)
+    End Sub
+
+    <Fact>
+    Public Sub OffLeavesNewProcessesAloneUntilOn()
+        StartUp(withThreads:=True)
+        f.offBtn.Checked = True
+        Assert.Equal("Application Firewall is OFF.", f.NotifyIcon1.BalloonTipText)
+        Dim p = Run("afwwhileoff")
+        Threading.Thread.Sleep(3000)
+        Assert.False(p.HasExited)
+        Assert.False(Application.OpenForms.OfType(Of Form3)().Any(Function(w) w.Visible))
+        f.onBtn.Checked = True
+        Assert.Equal("Application Firewall is ON.", f.NotifyIcon1.BalloonTipText)
+        Answer(False)
+        Assert.True(Within(Function() Denied().Contains(" afwwhileoff attempted to run.(Killed)")))
+    End Sub
+End Class
