@@ -519,7 +519,7 @@ offwait:
         windowsWriter.Close()
         pathsWriter.Close()
         processesBook.Clear()
-        For Each itemTitle As System.Windows.Forms.ListViewItem In Me.AcceptListView.Items
+        For Each itemTitle As System.Windows.Forms.ListViewItem In New ArrayList(Me.AcceptListView.Items)
             If itemTitle.Checked = True Then
                 itemTitle.Remove()
             End If
@@ -882,7 +882,7 @@ offwait:
         System.Threading.Thread.Sleep(2000)
         resetcount = processesBook.Count
         processesBook.Clear()
-        For Each itemTitle As System.Windows.Forms.ListViewItem In Me.AcceptListView.Items
+        For Each itemTitle As System.Windows.Forms.ListViewItem In New ArrayList(Me.AcceptListView.Items)
             itemTitle.Remove()
         Next
         processWriter = New IO.StreamWriter(AppDomain.CurrentDomain.BaseDirectory & "processes.txt", True)

@@ -4,11 +4,12 @@ Imports System.Reflection
 'or raise Load, and run what Load runs after that check, in Load's order, through Form1's members.
 Public MustInherit Class Behind
     Implements IDisposable
-    Protected ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
+    Protected Shared ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
     Protected Const Settings As String = "SOFTWARE\APPLICATION FIREWALL"
     Protected Const RunKey As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Run"
     Protected f As Form1
-    Protected Children As New List(Of System.Diagnostics.Process)
+    Protected FirstRunAnswer As DialogResult
+    Private ReadOnly children As New List(Of System.Diagnostics.Process)
     Private ReadOnly threads As New List(Of Threading.Thread)
 
     Public Sub New()
@@ -19,21 +20,40 @@ Public MustInherit Class Behind
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RunKey).DeleteValue("Application Firewall", False)
     End Sub
 
-    Protected Sub Invoke(ByVal name As String, ParamArray args() As Object)
-        GetType(Form1).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, args)
+    Protected Sub Invoke(ByVal name As String)
+        GetType(Form1).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, Nothing)
     End Sub
 
-    'Clicks OK or Cancel on the first-run question (Dialog1) whenever it shows.
-    Protected Sub AnswerFirstRun(ByVal answer As DialogResult)
-        AddHandler Dialog1.Shown, Sub() If answer = DialogResult.OK Then Dialog1.OK_Button.PerformClick() Else Dialog1.Cancel_Button.PerformClick()
+    'Clicks a button or menu item of Form1, which is never shown, through its Click event.
+    Protected Shared Sub Click(ByVal target As Object)
+        target.GetType().GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {EventArgs.Empty})
+    End Sub
+
+    'Clicks, as a user would, the button with this text on the next window that shows it.
+    Protected Shared Sub ClickWhenShown(ByVal text As String)
+        Dim t As New Threading.Thread(Sub()
+                                          Dim button As Button = Nothing
+                                          Within(Function()
+                                                     Try
+                                                         button = Application.OpenForms.Cast(Of Form)().Where(Function(w) w.Visible).SelectMany(Function(w) w.Controls.OfType(Of Button)()).FirstOrDefault(Function(b) b.Text.Replace("&", "") = text)
+                                                     Catch ex As InvalidOperationException 'the open forms changed meanwhile
+                                                     End Try
+                                                     Return button IsNot Nothing
+                                                 End Function)
+                                          If button IsNot Nothing Then button.FindForm().Invoke(Sub() button.PerformClick())
+                                      End Sub)
+        t.IsBackground = True
+        t.Start()
     End Sub
 
     'What Form1_Load does after Checkdate; the threads only when the test asks for them.
     Protected Sub StartUp(Optional ByVal firstRun As DialogResult = DialogResult.Cancel, Optional ByVal withThreads As Boolean = False)
+        Shut()
         My.Forms.Form1 = Nothing
         My.Forms.Dialog1 = Nothing
-        f = Form1
-        AnswerFirstRun(firstRun)
+        f = Form1 'the default instance, which Form3 reaches
+        FirstRunAnswer = firstRun
+        AddHandler Dialog1.Shown, Sub() If FirstRunAnswer = DialogResult.OK Then Dialog1.OK_Button.PerformClick() Else Dialog1.Cancel_Button.PerformClick()
         f.completepathname = "Empty"
         For Each name In {"processes.txt", "windowsnames.txt", "paths.txt", "denied.txt"}
             Dim w As New IO.StreamWriter(Folder & name, True) : w.Close()
@@ -64,7 +84,7 @@ Public MustInherit Class Behind
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), name) 'Mono names the process after the file.
         IO.File.Copy("/bin/sleep", path, True)
         Dim p = System.Diagnostics.Process.Start(path, "300")
-        Children.Add(p)
+        children.Add(p)
         Return p
     End Function
 
@@ -77,17 +97,22 @@ Public MustInherit Class Behind
         Return condition()
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then f.exitme = True
+    'Stops the threads and closes the form, as quitting the program would.
+    Private Sub Shut()
+        If f Is Nothing Then Return
+        f.exitme = True
         For Each t In threads
             t.Abort()
         Next
-        For Each p In Children
+        threads.Clear()
+        f.NotifyIcon1.Dispose() 'Mono's NotifyIcon does not join the form's components.
+        f.Dispose()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Shut()
+        For Each p In children
             If Not p.HasExited Then p.Kill()
         Next
-        If f IsNot Nothing Then
-            f.NotifyIcon1.Dispose() 'Mono's NotifyIcon does not join the form's components.
-            f.Dispose()
-        End If
     End Sub
 End Class

@@ -24,8 +24,9 @@ Public Class MonitorTests
         StartUp(withThreads:=True)
         Dim p = Run("afwdenied")
         Dim shown As String = Nothing
-        Answer(False, Sub(w) shown = w.idLabel.Text & " " & w.varpass.Text)
-        Assert.Equal(p.Id & " afwdenied", shown)
+        Answer(False, Sub(w) shown = w.idLabel.Text & " " & w.varpass.Text & " " & w.windowLabel.Text)
+        Dim title As String = p.MainWindowTitle 'Mono 6.8 reads "null" here.
+        Assert.Equal(p.Id & " afwdenied " & If(title = "", "afwdenied.exe", title), shown)
         Assert.True(Within(Function() Denied().Contains(" afwdenied attempted to run.(Killed)")))
         Assert.True(p.HasExited)
         Assert.True(Within(Function() f.denylistView.Items.Count = 1))

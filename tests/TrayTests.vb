@@ -1,0 +1,55 @@
+Public Class TrayTests
+    Inherits Behind
+
+    <Fact>
+    Public Sub TrayMenuTurnsTheFirewallAndStrictRulesOnAndOff()
+        StartUp()
+        Click(f.OffToolStripMenuItem1)
+        Assert.True(f.offBtn.Checked)
+        Assert.True(f.pausemain)
+        Assert.Equal("Application Firewall is OFF.", f.NotifyIcon1.BalloonTipText)
+        Assert.Null(f.OnToolStripMenuItem1.Image)
+        Click(f.OnToolStripMenuItem1)
+        Assert.True(f.onBtn.Checked)
+        Assert.False(f.pausemain)
+        Assert.Equal("Application Firewall is ON.", f.NotifyIcon1.BalloonTipText)
+        Assert.NotNull(f.OnToolStripMenuItem1.Image)
+        Click(f.StrictRulesOnOffToolStripMenuItem1)
+        Assert.True(f.strictBox.Checked AndAlso f.strictmode)
+        Assert.NotNull(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\" & Settings, "StrictMode", Nothing))
+        Click(f.StrictRulesOnOffToolStripMenuItem1)
+        Assert.False(f.strictBox.Checked OrElse f.strictmode)
+    End Sub
+
+    <Fact>
+    Public Sub ExitAsksAndStaysOnNo()
+        StartUp()
+        For Each exitControl As Object In {f.exititem, f.exitBtn}
+            ClickWhenShown("No")
+            Click(exitControl)
+            Assert.False(f.exitme)
+            Assert.False(f.offBtn.Checked)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ExitQuitsOnYes()
+        Dim child = System.Diagnostics.Process.Start("mono", """" & IO.Path.Combine(Folder, "ApplicationFirewall.Tests.exe") & """ exit")
+        Assert.True(child.WaitForExit(30000))
+        Assert.Equal(0, child.ExitCode)
+    End Sub
+End Class
+
+'Run as "ApplicationFirewall.Tests.exe exit": starts behind the check, answers Exit with Yes and
+'returns 2 unless the program has quit.
+Public Class ExitChild
+    Inherits Behind
+
+    Public Shared Function Main(ByVal args() As String) As Integer
+        Dim child As New ExitChild()
+        child.StartUp()
+        ClickWhenShown("Yes")
+        Click(child.f.exitBtn)
+        Return 2
+    End Function
+End Class
