@@ -88,6 +88,13 @@ Public MustInherit Class Behind
         Return p
     End Function
 
+    'Runs this test program again as a child (see Child) and returns its exit code.
+    Protected Shared Function RunChild(ByVal mode As String) As Integer
+        Dim child = System.Diagnostics.Process.Start("mono", """" & IO.Path.Combine(Folder, "ApplicationFirewall.Tests.exe") & """ " & mode)
+        Assert.True(child.WaitForExit(30000), mode & " did not end")
+        Return child.ExitCode
+    End Function
+
     'Waits up to ten seconds for a condition that another thread makes true.
     Protected Shared Function Within(ByVal condition As Func(Of Boolean)) As Boolean
         For i = 1 To 100

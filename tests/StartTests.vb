@@ -4,6 +4,11 @@ Public Class StartTests
     Inherits Behind
 
     <Fact>
+    Public Sub StartShowsTheExpiryMessageAndEnds()
+        Assert.Equal(0, RunChild("start"))
+    End Sub
+
+    <Fact>
     Public Sub StartUpReadsTheListsAndSettingsBack()
         IO.File.WriteAllLines(Folder & "processes.txt", {"editor", "player"})
         IO.File.WriteAllLines(Folder & "windowsnames.txt", {"Editor", "player.exe"})

@@ -34,22 +34,6 @@ Public Class TrayTests
 
     <Fact>
     Public Sub ExitQuitsOnYes()
-        Dim child = System.Diagnostics.Process.Start("mono", """" & IO.Path.Combine(Folder, "ApplicationFirewall.Tests.exe") & """ exit")
-        Assert.True(child.WaitForExit(30000))
-        Assert.Equal(0, child.ExitCode)
+        Assert.Equal(0, RunChild("exit"))
     End Sub
-End Class
-
-'Run as "ApplicationFirewall.Tests.exe exit": starts behind the check, answers Exit with Yes and
-'returns 2 unless the program has quit.
-Public Class ExitChild
-    Inherits Behind
-
-    Public Shared Function Main(ByVal args() As String) As Integer
-        Dim child As New ExitChild()
-        child.StartUp()
-        ClickWhenShown("Yes")
-        Click(child.f.exitBtn)
-        Return 2
-    End Function
 End Class
