@@ -20,8 +20,8 @@ Public MustInherit Class Behind
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey(RunKey).DeleteValue("Application Firewall", False)
     End Sub
 
-    Protected Sub Invoke(ByVal name As String)
-        GetType(Form1).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, Nothing)
+    Protected Sub Invoke(ByVal name As String, ParamArray args() As Object)
+        GetType(Form1).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(f, args)
     End Sub
 
     'Clicks a button or menu item of Form1, which is never shown, through its Click event.

@@ -4,6 +4,9 @@ Public Class TrayTests
     <Fact>
     Public Sub TrayMenuTurnsTheFirewallAndStrictRulesOnAndOff()
         StartUp()
+        Invoke("Cmenu_MouseUp", f.NotifyIcon1, New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+        Assert.True(f.ContextMenuStrip1.Visible)
+        f.ContextMenuStrip1.Close()
         Click(f.OffToolStripMenuItem1)
         Assert.True(f.offBtn.Checked)
         Assert.True(f.pausemain)
