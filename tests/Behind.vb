@@ -55,9 +55,14 @@ Public MustInherit Class Behind
         FirstRunAnswer = firstRun
         AddHandler Dialog1.Shown, Sub() If FirstRunAnswer = DialogResult.OK Then Dialog1.OK_Button.PerformClick() Else Dialog1.Cancel_Button.PerformClick()
         f.completepathname = "Empty"
-        For Each name In {"processes.txt", "windowsnames.txt", "paths.txt", "denied.txt"}
-            Dim w As New IO.StreamWriter(Folder & name, True) : w.Close()
-        Next
+        f.processWriter = New IO.StreamWriter(Folder & "processes.txt", True)
+        f.windowsWriter = New IO.StreamWriter(Folder & "windowsnames.txt", True)
+        f.pathsWriter = New IO.StreamWriter(Folder & "paths.txt", True)
+        f.logwriter = New IO.StreamWriter(Folder & "denied.txt", True)
+        f.processWriter.Close()
+        f.windowsWriter.Close()
+        f.pathsWriter.Close()
+        f.logwriter.Close()
         AddHandler f.AcceptListView.ColumnClick, DirectCast([Delegate].CreateDelegate(GetType(ColumnClickEventHandler), f, "AcceptListView_ColumnClick"), ColumnClickEventHandler)
         f.systemaccepts.Add(System.Diagnostics.Process.GetCurrentProcess.ProcessName)
         Invoke("syser")
