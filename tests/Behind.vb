@@ -9,7 +9,7 @@ Public MustInherit Class Behind
     Protected Const RunKey As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Run"
     Protected f As Form1
     Protected FirstRunAnswer As DialogResult
-    Private ReadOnly children As New List(Of System.Diagnostics.Process)
+    Protected ReadOnly Children As New List(Of System.Diagnostics.Process)
     Private ReadOnly threads As New List(Of Threading.Thread)
 
     Public Sub New()
@@ -89,7 +89,7 @@ Public MustInherit Class Behind
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), name) 'Mono names the process after the file.
         IO.File.Copy("/bin/sleep", path, True)
         Dim p = System.Diagnostics.Process.Start(path, "300")
-        children.Add(p)
+        Children.Add(p)
         Return p
     End Function
 
@@ -123,7 +123,7 @@ Public MustInherit Class Behind
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Shut()
-        For Each p In children
+        For Each p In Children
             If Not p.HasExited Then p.Kill()
         Next
     End Sub

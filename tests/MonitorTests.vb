@@ -10,8 +10,7 @@ Public Class MonitorTests
                            End Function), "no warning")
         Assert.True(Application.OpenForms.OfType(Of Form2)().Any())
         If beforeAnswer IsNot Nothing Then beforeAnswer(warning)
-        Dim name As String = warning.varpass.Text 'a user answers after the killed process is gone
-        Within(Function() System.Diagnostics.Process.GetProcessesByName(name).Length = 0)
+        Within(Function() Not Children.Any(Function(c) IO.Path.GetFileName(c.StartInfo.FileName) = warning.varpass.Text AndAlso Not c.HasExited)) 'a user answers after the killed process is gone
         Dim button As Button = If(allow, warning.allowBtn, warning.denyBtn)
         warning.Invoke(Sub() button.PerformClick())
         Return warning
