@@ -115,6 +115,7 @@ Public MustInherit Class Behind
         f.exitme = True
         For Each t In threads
             t.Abort()
+            t.Join(5000) 'before the test's processes end: the monitor reads the names of what runs
         Next
         threads.Clear()
         f.NotifyIcon1.Dispose() 'Mono's NotifyIcon does not join the form's components.

@@ -2,7 +2,7 @@ Public Class MonitorTests
     Inherits Behind
 
     'Waits for the monitor's warning (Form3, over Form2) and answers it as a user would.
-    Private Function Answer(ByVal allow As Boolean, Optional ByVal beforeAnswer As Action(Of Form3) = Nothing) As Form3
+    Private Sub Answer(ByVal allow As Boolean, Optional ByVal beforeAnswer As Action(Of Form3) = Nothing)
         Dim warning As Form3 = Nothing
         Assert.True(Within(Function()
                                warning = Application.OpenForms.OfType(Of Form3)().FirstOrDefault(Function(w) w.Visible)
@@ -13,8 +13,7 @@ Public Class MonitorTests
         Within(Function() Not Children.Any(Function(c) IO.Path.GetFileName(c.StartInfo.FileName) = warning.varpass.Text AndAlso Not c.HasExited)) 'a user answers after the killed process is gone
         Dim button As Button = If(allow, warning.allowBtn, warning.denyBtn)
         warning.Invoke(Sub() button.PerformClick())
-        Return warning
-    End Function
+    End Sub
 
     Private Function Denied() As String
         Return IO.File.ReadAllText(Folder & "denied.txt")
