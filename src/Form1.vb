@@ -131,6 +131,11 @@ Public Class Form1
     Private Sub syser()
         syscount = 0
         For Each p As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses
+            Try
+                p.ProcessName.ToString()
+            Catch 'it has ended since the snapshot.
+                Continue For
+            End Try
             If systemaccepts.contains(p.ProcessName) Then
                 syscount += 1
             End If
@@ -188,7 +193,10 @@ refresh:
             p = System.Diagnostics.Process.GetProcesses()
             processbookbeforefind.Clear()
             For Each poutput In p
+                Try
                 processbookbeforefind.Add(poutput.ProcessName.ToString) 'get running processes.
+                Catch 'it has ended since the snapshot.
+                End Try
             Next
             Dim totalprocs As Integer = processesBook.count 'get total from legal file.
             total = totalprocs + syscount
@@ -200,7 +208,11 @@ refresh:
             For Each proc As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses 'GET NEWLY RUNNING PROCESSESS.
                 If pausemain = True Then Exit For
                 If exitme = True Then Exit While
+                Try
                 If systemaccepts.Contains(proc.ProcessName) Then syscountsets += 1 'reduce # of checks in processesbook from total.
+                Catch 'it has ended since the snapshot.
+                    Continue For
+                End Try
                 For Each ITEM As ListViewItem In AcceptListView.Items
                     If pausemain = True Then Exit For
                     If exitme = True Then Exit While
@@ -227,6 +239,11 @@ offwait:
                     GoTo offwait
                 End If
                 If readyforalertmode = True Then alertmode = True
+                Try
+                    poutput.ProcessName.ToString()
+                Catch 'it has ended since the snapshot.
+                    Continue For
+                End Try
                 If systemaccepts.Contains(poutput.ProcessName) = False Then
                     If processesBook.Contains(poutput.ProcessName) = False Then
                         Timer1.Enabled = True
@@ -685,6 +702,11 @@ offwait:
                     p = System.Diagnostics.Process.GetProcesses()
                     For Each i In p
                         If resetted = True Then Exit For
+                        Try
+                            i.ProcessName.ToString()
+                        Catch 'it has ended since the snapshot.
+                            Continue For
+                        End Try
                         If systemaccepts.contains(i.ProcessName) = False Then
                             If processesBook.Contains(i.ProcessName) = False Then
                                 Try
@@ -973,6 +995,11 @@ offwait:
         End If
         If Dialog1.Simple = True Then
             For Each p As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses
+                Try
+                    p.ProcessName.ToString()
+                Catch 'it has ended since the snapshot.
+                    Continue For
+                End Try
                 If systemaccepts.contains(p.ProcessName) Then
                 Else
                     processWriter = New IO.StreamWriter(AppDomain.CurrentDomain.BaseDirectory & "processes.txt", True)

@@ -28,7 +28,7 @@ Public Class MonitorTests
         Dim title As String = p.MainWindowTitle 'Mono 6.8 reads "null" here.
         Assert.Equal(p.Id & " afwdenied " & If(title = "", "afwdenied.exe", title), shown)
         Assert.True(Within(Function() Denied().Contains(" afwdenied attempted to run.(Killed)")))
-        Assert.True(p.HasExited)
+        Assert.True(p.WaitForExit(5000))
         Assert.True(Within(Function() f.denylistView.Items.Count = 1))
         Assert.DoesNotContain("afwdenied", IO.File.ReadAllText(Folder & "processes.txt"))
     End Sub
@@ -68,7 +68,7 @@ Public Class MonitorTests
         Answer(False, Sub(w)
                           Dim other = Run("afwsecond")
                           Assert.True(Within(Function() Denied().Contains(" afwsecond attempted to run.(Killed)")))
-                          Assert.True(other.HasExited)
+                          Assert.True(other.WaitForExit(5000))
                           Assert.True(f.Timer1.Enabled)
                           Assert.True(Within(Function() f.freecount = 1) AndAlso Within(Function() f.freecount = 0), "no blinking")
                           IO.File.Delete(sound)
@@ -88,10 +88,23 @@ Public Class MonitorTests
         f.strictBox.Checked = True
         Dim p = Run("afwstrict")
         Assert.True(Within(Function() Denied().Contains(" afwstrict attempted to run.(Killed)")))
-        Assert.True(p.HasExited)
+        Assert.True(p.WaitForExit(5000))
         Assert.Equal("Process afwstrict attempted to run.", f.NotifyIcon1.BalloonTipText)
         Assert.EndsWith(" afwstrict attempted to run.(Killed)", f.denylistView.Items(0).Text)
         Assert.False(Application.OpenForms.OfType(Of Form3)().Any(Function(w) w.Visible))
+    End Sub
+
+    <Fact>
+    Public Sub ProcessesThatEndWhileScannedArePassedOver()
+        IO.File.WriteAllLines(Folder & "processes.txt", {"sh", "dash", "true", "sleep"})
+        StartUp(withThreads:=True)
+        'Accepted programs that start and end while the monitor reads the names of what runs.
+        Dim shortLived = Sub() System.Diagnostics.Process.Start("sh", "-c 'i=0; while [ $i -lt 800 ]; do /bin/true; /bin/sleep 0.003; i=$((i+1)); done'").WaitForExit()
+        shortLived()
+        Run("afwwarned")
+        Answer(False, Sub(w) shortLived()) 'the alerting thread scans while the warning is open
+        Assert.True(Within(Function() Denied().Contains(" afwwarned attempted to run.(Killed)")))
+        Assert.True(f.reeper.IsAlive)
     End Sub
 
     <Fact>
