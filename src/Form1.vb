@@ -817,7 +817,7 @@ offwait:
     End Sub
     Private Sub Hider()
         System.Threading.Thread.Sleep(5000)
-        Me.Hide()
+        Me.Invoke(New MethodInvoker(AddressOf Me.Hide))
     End Sub
     Private Sub AcceptListView_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs)
         Dim lviCurrent As ListViewItem

@@ -20,6 +20,14 @@ Public Class SettingsTests
         StartUp()
         Assert.True(Boxes().All(Function(box) box.Checked))
         Assert.True(f.strictmode)
+        RemoveHandler f.Load, DirectCast([Delegate].CreateDelegate(GetType(EventHandler), f, "Form1_Load"), EventHandler) 'Load has run, behind the check.
+        f.Show() 'as the program shows it after Load: Minimize on Start hides it 5 s later, and the tray's left click shows it again.
+        Assert.True(Within(Function()
+                               Application.DoEvents()
+                               Return Not f.Visible
+                           End Function), "not hidden")
+        Invoke("Cmenu_MouseUp", f.NotifyIcon1, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Assert.True(f.Visible)
         For Each box In Boxes()
             box.Checked = False
         Next
