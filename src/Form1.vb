@@ -252,7 +252,7 @@ offwait:
                             NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
                             NotifyIcon1.BalloonTipTitle = poutput.MainWindowTitle
                             NotifyIcon1.BalloonTipText = "Process " & poutput.ProcessName & " attempted to run."
-                            NotifyIcon1.ShowBalloonTip(2)
+                            Me.Invoke(New Action(Of Integer)(AddressOf NotifyIcon1.ShowBalloonTip), 2)
                             Application.DoEvents()
                             Dim regularname As String = poutput.ProcessName
                             logwriter = New IO.StreamWriter(AppDomain.CurrentDomain.BaseDirectory & "denied.txt", True)
@@ -357,7 +357,7 @@ offwait:
                             NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
                             NotifyIcon1.BalloonTipTitle = winname
                             NotifyIcon1.BalloonTipText = "Process " & proname & " added to Accepts List."
-                            NotifyIcon1.ShowBalloonTip(2)
+                            Me.Invoke(New Action(Of Integer)(AddressOf NotifyIcon1.ShowBalloonTip), 2)
                             Application.DoEvents()
                             windowsWriter.Close()
                             pathsWriter.Close()
@@ -409,7 +409,7 @@ offwait:
                         NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
                         NotifyIcon1.BalloonTipTitle = "You are protected."
                         NotifyIcon1.BalloonTipText = "Auto Entering Strict Mode"
-                        NotifyIcon1.ShowBalloonTip(2)
+                        Me.Invoke(New Action(Of Integer)(AddressOf NotifyIcon1.ShowBalloonTip), 2)
                     End If
                     simplecheck = True
                     Application.DoEvents()
@@ -419,7 +419,7 @@ offwait:
                         NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
                         NotifyIcon1.BalloonTipTitle = "Protection you can trust."
                         NotifyIcon1.BalloonTipText = "Auto Exiting Strict Mode"
-                        NotifyIcon1.ShowBalloonTip(2)
+                        Me.Invoke(New Action(Of Integer)(AddressOf NotifyIcon1.ShowBalloonTip), 2)
                     End If
                     simplecheck = False
                     Application.DoEvents()

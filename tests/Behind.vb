@@ -11,6 +11,8 @@ Public MustInherit Class Behind
     Protected FirstRunAnswer As DialogResult
     Protected ReadOnly Children As New List(Of System.Diagnostics.Process)
     Private ReadOnly threads As New List(Of Threading.Thread)
+    Private ReadOnly looping As New ApplicationContext 'Form1's thread runs it as Application.Run runs the program
+    Private loopThread As Threading.Thread
 
     Public Sub New()
         For Each name In {"processes.txt", "windowsnames.txt", "paths.txt", "denied.txt"}
@@ -46,9 +48,26 @@ Public MustInherit Class Behind
         t.Start()
     End Sub
 
-    'What Form1_Load does after Checkdate; the threads only when the test asks for them.
+    'What Form1_Load does after Checkdate; the threads only when the test asks for them. With the
+    'threads, Form1 runs as in the program: a thread that handles its messages as Application.Run does
+    'makes it and its window while the monitor runs, and the test acts on it through its Invoke.
+    'The window stays hidden, as after Minimize on Start.
     Protected Sub StartUp(Optional ByVal firstRun As DialogResult = DialogResult.Cancel, Optional ByVal withThreads As Boolean = False)
         Shut()
+        If Not withThreads Then
+            Begin(firstRun, False)
+            Return
+        End If
+        loopThread = New Threading.Thread(Sub()
+                                              Begin(firstRun, True)
+                                              Application.Run(looping)
+                                          End Sub)
+        loopThread.IsBackground = True
+        loopThread.Start()
+        Assert.True(Within(Function() f IsNot Nothing AndAlso f.readyforalertmode)) 'the monitor has seen what runs now.
+    End Sub
+
+    Private Sub Begin(ByVal firstRun As DialogResult, ByVal withThreads As Boolean)
         My.Forms.Form1 = Nothing
         My.Forms.Dialog1 = Nothing
         f = Form1 'the default instance, which Form3 reaches
@@ -75,13 +94,13 @@ Public MustInherit Class Behind
                 threads.Add(New Threading.Thread(DirectCast([Delegate].CreateDelegate(GetType(Threading.ThreadStart), f, name), Threading.ThreadStart)))
             Next
             threads.Add(f.reeper)
+            f.Handle.ToString() 'its window, before its threads run
         End If
         Invoke("CheckRun")
         For Each t In threads
             t.IsBackground = True
             t.Start()
         Next
-        If withThreads Then Within(Function() f.readyforalertmode) 'the monitor has seen what runs now.
     End Sub
 
     'Starts a copy of sleep under a name of the test's own, as a new program the user runs.
@@ -118,8 +137,21 @@ Public MustInherit Class Behind
             t.Join(5000) 'before the test's processes end: the monitor reads the names of what runs
         Next
         threads.Clear()
-        f.NotifyIcon1.Dispose() 'Mono's NotifyIcon does not join the form's components.
-        f.Dispose()
+        Dim close As MethodInvoker = Sub()
+                                         If loopThread IsNot Nothing Then
+                                             looping.MainForm = f 'Mono ends the loop through its main form's window.
+                                             looping.ExitThread()
+                                         End If
+                                         f.NotifyIcon1.Dispose() 'Mono's NotifyIcon does not join the form's components.
+                                         f.Dispose()
+                                     End Sub
+        If loopThread Is Nothing Then
+            close()
+        Else
+            f.Invoke(close)
+            loopThread.Join(5000)
+            loopThread = Nothing
+        End If
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

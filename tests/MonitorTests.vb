@@ -41,7 +41,7 @@ Public Class MonitorTests
         IO.File.WriteAllText(path & ".sh", "#!/bin/sh" & vbLf & "touch " & relaunched & vbLf)
         System.Diagnostics.Process.Start("chmod", "+x " & path & ".sh").WaitForExit()
         StartUp(withThreads:=True)
-        f.LaunchBox.Checked = True
+        f.Invoke(Sub() f.LaunchBox.Checked = True)
         Dim p = Run("afwallowed")
         Answer(True, Sub(w) 'the program that runs again at that path leaves a mark.
                          IO.File.Delete(path)
@@ -73,7 +73,7 @@ Public Class MonitorTests
                           Assert.True(Within(Function() f.freecount = 1) AndAlso Within(Function() f.freecount = 0), "no blinking")
                           IO.File.Delete(sound)
                           Assert.True(Within(Function() IO.File.Exists(sound)), "no sound")
-                          f.soundBox.Checked = True
+                          f.Invoke(Sub() f.soundBox.Checked = True)
                           Threading.Thread.Sleep(1500)
                           IO.File.Delete(sound)
                           Threading.Thread.Sleep(2500)
@@ -83,15 +83,22 @@ Public Class MonitorTests
     End Sub
 
     <Fact>
-    Public Sub StrictRulesKillAtOnce()
+    Public Sub StrictRulesKillAtOnceUntilTurnedOff()
         StartUp(withThreads:=True)
-        f.strictBox.Checked = True
+        f.Invoke(Sub() f.strictBox.Checked = True)
         Dim p = Run("afwstrict")
         Assert.True(Within(Function() Denied().Contains(" afwstrict attempted to run.(Killed)")))
         Assert.True(p.WaitForExit(5000))
         Assert.Equal("Process afwstrict attempted to run.", f.NotifyIcon1.BalloonTipText)
+        Assert.True(Within(Function() f.denylistView.Items.Count = 1))
         Assert.EndsWith(" afwstrict attempted to run.(Killed)", f.denylistView.Items(0).Text)
         Assert.False(Application.OpenForms.OfType(Of Form3)().Any(Function(w) w.Visible))
+        f.Invoke(Sub() f.strictBox.Checked = False)
+        f.Invoke(Sub() f.offBtn.Checked = True) 'Off and On: Form1's thread shows their balloons in place of the strict kill's
+        f.Invoke(Sub() f.onBtn.Checked = True)
+        Run("afwafterstrict")
+        Answer(False)
+        Assert.True(Within(Function() Denied().Contains(" afwafterstrict attempted to run.(Killed)")))
     End Sub
 
     <Fact>
@@ -112,7 +119,7 @@ Public Class MonitorTests
         IO.File.WriteAllLines(Folder & "processes.txt", {"firefox"})
         StartUp(withThreads:=True)
         f.webnemail.Add("firefox") 'as Load lists it
-        f.browseBox.Checked = True
+        f.Invoke(Sub() f.browseBox.Checked = True)
         Dim browser = Run("firefox")
         Assert.True(Within(Function() f.NotifyIcon1.BalloonTipText = "Auto Entering Strict Mode"))
         Assert.True(f.strictmode)
@@ -124,13 +131,13 @@ Public Class MonitorTests
     <Fact>
     Public Sub OffLeavesNewProcessesAloneUntilOn()
         StartUp(withThreads:=True)
-        f.offBtn.Checked = True
+        f.Invoke(Sub() f.offBtn.Checked = True)
         Assert.Equal("Application Firewall is OFF.", f.NotifyIcon1.BalloonTipText)
         Dim p = Run("afwwhileoff")
         Threading.Thread.Sleep(3000)
         Assert.False(p.HasExited)
         Assert.False(Application.OpenForms.OfType(Of Form3)().Any(Function(w) w.Visible))
-        f.onBtn.Checked = True
+        f.Invoke(Sub() f.onBtn.Checked = True)
         Assert.Equal("Application Firewall is ON.", f.NotifyIcon1.BalloonTipText)
         Answer(False)
         Assert.True(Within(Function() Denied().Contains(" afwwhileoff attempted to run.(Killed)")))
