@@ -138,17 +138,17 @@ Public MustInherit Class Behind
         Next
         threads.Clear()
         Dim close As MethodInvoker = Sub()
-                                         If loopThread IsNot Nothing Then
-                                             looping.MainForm = f 'Mono ends the loop through its main form's window.
-                                             looping.ExitThread()
-                                         End If
                                          f.NotifyIcon1.Dispose() 'Mono's NotifyIcon does not join the form's components.
                                          f.Dispose()
                                      End Sub
         If loopThread Is Nothing Then
             close()
         Else
-            f.Invoke(close)
+            f.Invoke(Sub()
+                         looping.MainForm = f 'Mono ends the loop through its main form's window.
+                         looping.ExitThread()
+                         close()
+                     End Sub)
             loopThread.Join(5000)
             loopThread = Nothing
         End If
