@@ -15,8 +15,16 @@ Public Class MonitorTests
         warning.Invoke(Sub() button.PerformClick())
     End Sub
 
+    'Reads a file of the program's while it runs. A reader that shares the file for reading alone
+    'makes the program's writer fail to open it, and its line is lost.
+    Private Shared Function Read(ByVal name As String) As String
+        Using reader As New IO.StreamReader(New IO.FileStream(Folder & name, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
+            Return reader.ReadToEnd()
+        End Using
+    End Function
+
     Private Function Denied() As String
-        Return IO.File.ReadAllText(Folder & "denied.txt")
+        Return Read("denied.txt")
     End Function
 
     <Fact>
@@ -47,7 +55,7 @@ Public Class MonitorTests
                          IO.File.Delete(path)
                          IO.File.Move(path & ".sh", path)
                      End Sub)
-        Assert.True(Within(Function() IO.File.ReadAllText(Folder & "processes.txt").Contains("afwallowed")))
+        Assert.True(Within(Function() Read("processes.txt").Contains("afwallowed")))
         Assert.True(Within(Function() f.AcceptListView.Items.Cast(Of ListViewItem).Any(Function(i) i.Text = "afwallowed")))
         Assert.Contains(path, IO.File.ReadAllLines(Folder & "paths.txt"))
         Assert.Equal("Process afwallowed added to Accepts List.", f.NotifyIcon1.BalloonTipText)
