@@ -21,6 +21,7 @@ Public Class Form1
         End Function
     End Class
     Private sortColumn As Integer = -1
+    Private sortSense As SortOrder = SortOrder.None 'the last click's order; the list itself goes back to None.
     Friend processesBook = New ArrayList 'keep record of running processes.
     Friend systemaccepts = New ArrayList 'always accept system processes.
     Friend webnemail = New ArrayList 'web and email app
@@ -33,6 +34,7 @@ Public Class Form1
     Friend windowsWriter As System.IO.StreamWriter
     Friend logReader As System.IO.StreamReader
     Friend logwriter As System.IO.StreamWriter
+    Friend loglock As New Object 'one thread at a time opens denied.txt.
     Friend mainthreadid As Integer 'monitor the id for the main thread.
     Friend pausemain As Boolean 'used to pause the main thread while changes are being made.
     Friend refreshing As Boolean 'is the list being refreshed.
@@ -267,7 +269,7 @@ offwait:
                                 End Try
                             End Try
                             logwriter.Close()
-                            refreshdeniedlog()
+                            Me.Invoke(New MethodInvoker(AddressOf refreshdeniedlog))
                             Timer1.Enabled = False
                             Dim b As New Bitmap(ImageList1.Images(2))
                             NotifyIcon1.Icon = Drawing.Icon.FromHandle(b.GetHicon)
@@ -367,7 +369,7 @@ offwait:
                             Form3.varpass.Text = Nothing
                             Form3.windowLabel.Text = Nothing
                             Form3.Dispose()
-                            refreshAcceptList()
+                            Me.Invoke(New MethodInvoker(AddressOf refreshAcceptList))
                             refreshing = True
                         Else
                             Form2.Dispose()
@@ -377,6 +379,7 @@ offwait:
                             NotifyIcon1.Icon = Drawing.Icon.FromHandle(b.GetHicon)
                             warnem = False
                             alertmode = False
+                            SyncLock loglock
                             Try
                                 If poutput.HasExited Then
                                 Else : poutput.Kill()
@@ -392,7 +395,8 @@ offwait:
                                 End Try
                             End Try
                             logwriter.Close()
-                            refreshdeniedlog()
+                            End SyncLock
+                            Me.Invoke(New MethodInvoker(AddressOf refreshdeniedlog))
                         End If
                         alertingme = False
                     End If
@@ -469,7 +473,7 @@ offwait:
         Catch
         End Try
         Dim test As Integer = System.Diagnostics.Process.GetCurrentProcess.Id
-        Dim oldproc As String = System.Diagnostics.Process.GetProcessById(test).ToString
+        Dim oldproc As String = System.Diagnostics.Process.GetProcessById(test).ProcessName
         processesBook.add(oldproc)
         processReader = New System.IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory & "processes.txt")
         Dim processesprocess As String
@@ -581,6 +585,7 @@ offwait:
         pausemain = True
         CheckForIllegalCrossThreadCalls = False
         denylistView.Items.Clear()
+        SyncLock loglock
         logReader = New System.IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory & "denied.txt")
         Dim logprocess As String
         Dim flooper As Integer = 0
@@ -590,6 +595,7 @@ offwait:
             flooper = flooper + 1
         Loop
         logReader.Close()
+        End SyncLock
         pausemain = False
     End Sub
     Private Sub clearlogBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles clearlogBtn.Click
@@ -714,6 +720,7 @@ offwait:
                                 Catch
                                     completepathname = "Unable to Query, Access Denied."
                                 End Try
+                                SyncLock loglock
                                 logwriter = New IO.StreamWriter(AppDomain.CurrentDomain.BaseDirectory & "denied.txt", True)
                                 Try
                                     i.Kill()
@@ -726,6 +733,7 @@ offwait:
                                     End Try
                                 End Try
                                 logwriter.Close()
+                                End SyncLock
                             End If
                         End If
                     Next
@@ -826,13 +834,14 @@ offwait:
             sortColumn = e.Column
             AcceptListView.Sorting = SortOrder.Ascending
         Else
-            Dim sense As SortOrder = AcceptListView.Sorting
+            Dim sense As SortOrder = sortSense
             If sense = SortOrder.Ascending Then
                 AcceptListView.Sorting = SortOrder.Descending
             Else
                 AcceptListView.Sorting = SortOrder.Ascending
             End If
         End If
+        sortSense = AcceptListView.Sorting
         AcceptListView.Sort()
         AcceptListView.ListViewItemSorter = New ListViewItemComparer(e.Column, AcceptListView.Sorting)
         My.Computer.FileSystem.DeleteFile(AppDomain.CurrentDomain.BaseDirectory & "processes.txt") : My.Computer.FileSystem.DeleteFile(AppDomain.CurrentDomain.BaseDirectory & "windowsnames.txt") : My.Computer.FileSystem.DeleteFile(AppDomain.CurrentDomain.BaseDirectory & "paths.txt")

@@ -71,6 +71,11 @@ Public Class MonitorTests
         IO.File.WriteAllText(recorder, "pcm.!default { type file; slave.pcm ""null""; file """ & sound & """; format ""raw"" }" & vbLf & "pcm.null { type null }" & vbLf)
         Dim alsa As String = Environment.GetEnvironmentVariable("ALSA_CONFIG_PATH")
         Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", recorder)
+        IO.File.WriteAllLines(Folder & "processes.txt", {"sh", "dash", "sleep"})
+        Dim flooder As String = IO.Path.Combine(IO.Path.GetTempPath(), "afwflood")
+        IO.File.Copy("/bin/sleep", flooder, True)
+        IO.File.Delete(flooder & ".stop")
+        Dim flood As System.Diagnostics.Process = Nothing
         StartUp(withThreads:=True)
         Run("afwfirst")
         Answer(False, Sub(w)
@@ -86,7 +91,15 @@ Public Class MonitorTests
                           IO.File.Delete(sound)
                           Threading.Thread.Sleep(2500)
                           Assert.False(IO.File.Exists(sound), "sound while disabled")
+                          'new programs, one after another, that the alerting thread kills and logs while Deny logs
+                          flood = System.Diagnostics.Process.Start("sh", "-c 'while [ ! -e " & flooder & ".stop ]; do " & flooder & " 0.5 & " & flooder & " 0.5 & sleep 0.01; done; wait'")
+                          Children.Add(flood)
+                          Threading.Thread.Sleep(2000)
                       End Sub)
+        Assert.True(Within(Function() Denied().Contains(" afwfirst attempted to run.(Killed)")))
+        IO.File.WriteAllText(flooder & ".stop", "") 'its programs end before the monitor looks again
+        flood.WaitForExit()
+        Assert.Contains(" afwflood attempted to run.(Killed)", Denied())
         Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", alsa)
     End Sub
 
