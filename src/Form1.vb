@@ -604,7 +604,7 @@ offwait:
         refreshdeniedlog()
     End Sub
     Private Sub startwBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles startwBox.CheckedChanged
-        Dim WshShell, val As Object
+        Dim WshShell As Object
         Dim temp As String
         WshShell = CreateObject("WScript.Shell")
         temp = Application.ExecutablePath
@@ -682,7 +682,7 @@ offwait:
         Loop Until exitme = True
     End Sub
     Private Sub strictBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles strictBox.CheckedChanged
-        Dim WshShell, val As Object
+        Dim WshShell As Object
         Dim temp As String
         WshShell = CreateObject("WScript.Shell")
         temp = "1"
@@ -744,7 +744,7 @@ offwait:
         Loop Until exitme = True
     End Sub
     Private Sub soundBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles soundBox.CheckedChanged
-        Dim WshShell, val As Object
+        Dim WshShell As Object
         Dim temp As String
         WshShell = CreateObject("WScript.Shell")
         temp = "1"
@@ -809,7 +809,7 @@ offwait:
         logReader.Close()
     End Sub
     Private Sub startminBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles startminBox.CheckedChanged
-        Dim WshShell, val As Object
+        Dim WshShell As Object
         Dim temp As String
         WshShell = CreateObject("WScript.Shell")
         temp = "1"
@@ -866,7 +866,7 @@ offwait:
         pausemain = False
     End Sub
     Private Sub launchBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LaunchBox.CheckedChanged
-        Dim WshShell, val As Object
+        Dim WshShell As Object
         Dim temp As String
         WshShell = CreateObject("WScript.Shell")
         temp = "1"
@@ -881,7 +881,7 @@ offwait:
         End If
     End Sub
     Private Sub browseBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles browseBox.CheckedChanged
-        Dim WshShell, val As Object
+        Dim WshShell As Object
         Dim temp As String
         WshShell = CreateObject("WScript.Shell")
         temp = "1"
@@ -1054,7 +1054,7 @@ offwait:
         pausemain = False
     End Sub
     Private Sub emailBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles emailBox.CheckedChanged
-        Dim WshShell, val As Object
+        Dim WshShell As Object
         Dim temp As String
         WshShell = CreateObject("WScript.Shell")
         temp = "1"
