@@ -105,9 +105,7 @@ Public Class Form1
         webnemail.add("OUTLOOK")
         webnemail.add("msimn")
         webnemail.add("fcc32")
-        Dim test As Integer = System.Diagnostics.Process.GetCurrentProcess.Id
-        Dim oldprocs As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(test)
-        systemaccepts.add(oldprocs.ProcessName)
+        systemaccepts.add(System.Diagnostics.Process.GetCurrentProcess.ProcessName)
         syser()
         pb1.Image = My.Resources.ApplicationFirewallNewLaunching.ToBitmap
         pb2.Image = SystemIcons.Warning.ToBitmap
@@ -196,7 +194,7 @@ refresh:
             processbookbeforefind.Clear()
             For Each poutput In p
                 Try
-                processbookbeforefind.Add(poutput.ProcessName.ToString) 'get running processes.
+                processbookbeforefind.Add(poutput.ProcessName) 'get running processes.
                 Catch 'it has ended since the snapshot.
                 End Try
             Next
@@ -225,7 +223,6 @@ refresh:
                 Next
             Next
             If syscountsets + iplaya >= System.Diagnostics.Process.GetProcesses().Length Then readyforalertmode = True Else resetted = False
-            Dim listing1 As Integer = (AcceptListView.Items.Count - iplaya)
             For Each poutput In p
                 If pausemain = True Then Exit For
                 If totalprocs = 0 Then Exit For 'first time logins.
@@ -256,15 +253,14 @@ offwait:
                             NotifyIcon1.BalloonTipText = "Process " & poutput.ProcessName & " attempted to run."
                             Me.Invoke(New Action(Of Integer)(AddressOf NotifyIcon1.ShowBalloonTip), 2)
                             Application.DoEvents()
-                            Dim regularname As String = poutput.ProcessName
                             logwriter = New IO.StreamWriter(AppDomain.CurrentDomain.BaseDirectory & "denied.txt", True)
                             Try
                                 poutput.Kill()
-                                logwriter.WriteLine(DateTime.Now & " " & poutput.ProcessName.ToString & " attempted to run.(Killed)")
+                                logwriter.WriteLine(DateTime.Now & " " & poutput.ProcessName & " attempted to run.(Killed)")
                             Catch ex As Exception
                                 Try
                                     Shell("taskkill /F /IM """ & poutput.ProcessName & ".exe"" /T", AppWinStyle.Hide)
-                                    logwriter.WriteLine(DateTime.Now & " " & poutput.ProcessName.ToString & " attempted to run.(UNABLE TO KILL!)")
+                                    logwriter.WriteLine(DateTime.Now & " " & poutput.ProcessName & " attempted to run.(UNABLE TO KILL!)")
                                 Catch
                                 End Try
                             End Try
@@ -322,9 +318,8 @@ offwait:
                             Else
                                 If LaunchBox.Checked = True Then
                                     Try
-                                        Dim thatname As String = pathname
-                                        If thatname.Contains("Unable") = False Then
-                                            plist.StartInfo.FileName = thatname
+                                        If pathname.Contains("Unable") = False Then
+                                            plist.StartInfo.FileName = pathname
                                             plist.Start()
                                         End If
                                     Catch
@@ -472,9 +467,7 @@ offwait:
             AcceptListView.Items.Clear()
         Catch
         End Try
-        Dim test As Integer = System.Diagnostics.Process.GetCurrentProcess.Id
-        Dim oldproc As String = System.Diagnostics.Process.GetProcessById(test).ProcessName
-        processesBook.add(oldproc)
+        processesBook.add(System.Diagnostics.Process.GetCurrentProcess.ProcessName)
         processReader = New System.IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory & "processes.txt")
         Dim processesprocess As String
         Dim windowsprocess As String
@@ -716,7 +709,7 @@ offwait:
                         If systemaccepts.contains(i.ProcessName) = False Then
                             If processesBook.Contains(i.ProcessName) = False Then
                                 Try
-                                    completepathname = i.MainModule.FileName.ToString
+                                    completepathname = i.MainModule.FileName
                                 Catch
                                     completepathname = "Unable to Query, Access Denied."
                                 End Try
@@ -724,11 +717,11 @@ offwait:
                                 logwriter = New IO.StreamWriter(AppDomain.CurrentDomain.BaseDirectory & "denied.txt", True)
                                 Try
                                     i.Kill()
-                                    logwriter.WriteLine(DateTime.Now & " " & i.ProcessName.ToString & " attempted to run.(Killed)")
+                                    logwriter.WriteLine(DateTime.Now & " " & i.ProcessName & " attempted to run.(Killed)")
                                 Catch ex As Exception
                                     Try
                                         Shell("taskkill /F /IM """ & i.ProcessName & ".exe"" /T", AppWinStyle.Hide)
-                                        logwriter.WriteLine(DateTime.Now & " " & i.ProcessName.ToString & " attempted to run.(UNABLE TO KILL!)")
+                                        logwriter.WriteLine(DateTime.Now & " " & i.ProcessName & " attempted to run.(UNABLE TO KILL!)")
                                     Catch
                                     End Try
                                 End Try
@@ -834,8 +827,7 @@ offwait:
             sortColumn = e.Column
             AcceptListView.Sorting = SortOrder.Ascending
         Else
-            Dim sense As SortOrder = sortSense
-            If sense = SortOrder.Ascending Then
+            If sortSense = SortOrder.Ascending Then
                 AcceptListView.Sorting = SortOrder.Descending
             Else
                 AcceptListView.Sorting = SortOrder.Ascending
@@ -849,15 +841,9 @@ offwait:
         windowsWriter = New IO.StreamWriter(AppDomain.CurrentDomain.BaseDirectory & "windowsnames.txt", True)
         pathsWriter = New IO.StreamWriter(AppDomain.CurrentDomain.BaseDirectory & "paths.txt", True)
         For Each lviCurrent In AcceptListView.Items
-            Dim an As String
-            Dim winname As String
-            Dim pathy As String
-            an = AcceptListView.Items(lviCurrent.Index).Text
-            winname = AcceptListView.Items(lviCurrent.Index).SubItems(1).Text
-            pathy = AcceptListView.Items(lviCurrent.Index).SubItems(2).Text
-            processWriter.WriteLine(an.ToString)
-            windowsWriter.WriteLine(winname.ToString)
-            pathsWriter.WriteLine(pathy.ToString)
+            processWriter.WriteLine(lviCurrent.Text)
+            windowsWriter.WriteLine(lviCurrent.SubItems(1).Text)
+            pathsWriter.WriteLine(lviCurrent.SubItems(2).Text)
         Next
         processWriter.Close()
         windowsWriter.Close()
