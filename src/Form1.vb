@@ -50,11 +50,11 @@ Public Class Form1
     Friend resetcount As Integer 'count of fresh new processes
     Friend total As Integer 'total processes
     Friend resetted As Boolean 'has the reset button been pressed
-    Friend kookie As String
+    Friend passname As String
     Friend BothMayHaveItem = New ArrayList
     Friend freecount As Integer
-    Friend simplecheck As Boolean
-    Friend simplecheck2 As Boolean
+    Friend autostrict As Boolean
+    Friend webnemailrunning As Boolean
     Friend reeper As New Threading.Thread(AddressOf reepershome)
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CheckForIllegalCrossThreadCalls = False 'must be first!
@@ -111,7 +111,7 @@ Public Class Form1
         pb2.Image = SystemIcons.Warning.ToBitmap
         ContextMenuStrip1.AllowTransparency = True
         exititem.Image = SystemIcons.Error.ToBitmap
-        simplecheck = False
+        autostrict = False
         procount()
         CheckSettings()
         simple()
@@ -177,13 +177,13 @@ Public Class Form1
         Dim p() As System.Diagnostics.Process
         Dim processbookbeforefind As New ArrayList
         Dim poutput As System.Diagnostics.Process
-        Dim plist As System.Diagnostics.Process
+        Dim relaunch As System.Diagnostics.Process
         Dim waitsecs = 0
-        plist = New System.Diagnostics.Process()
-        plist.StartInfo.UseShellExecute = False
-        plist.StartInfo.RedirectStandardOutput = False
-        plist.StartInfo.CreateNoWindow = False
-        plist.StartInfo.RedirectStandardError = False
+        relaunch = New System.Diagnostics.Process()
+        relaunch.StartInfo.UseShellExecute = False
+        relaunch.StartInfo.RedirectStandardOutput = False
+        relaunch.StartInfo.CreateNoWindow = False
+        relaunch.StartInfo.RedirectStandardError = False
         While 1
 refresh:
             If pausemain = True Then
@@ -202,7 +202,7 @@ refresh:
             total = totalprocs + syscount
             resetted = False
             BothMayHaveItem.Clear()
-            Dim iplaya As Integer = 0
+            Dim listcountsets As Integer = 0
             Dim syscountsets As Integer = 0
             Dim duplicates As Integer = 0
             For Each proc As System.Diagnostics.Process In System.Diagnostics.Process.GetProcesses 'GET NEWLY RUNNING PROCESSESS.
@@ -218,11 +218,11 @@ refresh:
                     If exitme = True Then Exit While
                     If ITEM.Text.Contains(proc.ProcessName) Then
                         If BothMayHaveItem.Contains(proc.ProcessName) Then duplicates += 1
-                        iplaya += 1 'reduce# of checks in listview from total.
+                        listcountsets += 1 'reduce# of checks in listview from total.
                     End If
                 Next
             Next
-            If syscountsets + iplaya >= System.Diagnostics.Process.GetProcesses().Length Then readyforalertmode = True Else resetted = False
+            If syscountsets + listcountsets >= System.Diagnostics.Process.GetProcesses().Length Then readyforalertmode = True Else resetted = False
             For Each poutput In p
                 If pausemain = True Then Exit For
                 If totalprocs = 0 Then Exit For 'first time logins.
@@ -303,9 +303,9 @@ offwait:
                                 End Try
                             End Try
                         End If
-                        Form3.idLabel.Text = ID : kookie = proname
+                        Form3.idLabel.Text = ID : passname = proname
                         Application.DoEvents() 'form3 textchanged
-                        Form3.varpass.Text = kookie
+                        Form3.varpass.Text = passname
                         Form3.windowLabel.Text = windowTitle
                         Form2.Show()
                         If Form3.ShowDialog() = DialogResult.Yes Then
@@ -319,8 +319,8 @@ offwait:
                                 If LaunchBox.Checked = True Then
                                     Try
                                         If pathname.Contains("Unable") = False Then
-                                            plist.StartInfo.FileName = pathname
-                                            plist.Start()
+                                            relaunch.StartInfo.FileName = pathname
+                                            relaunch.Start()
                                         End If
                                     Catch
                                     End Try
@@ -359,7 +359,7 @@ offwait:
                             windowsWriter.Close()
                             pathsWriter.Close()
                             Form3.idLabel.Text = Nothing
-                            kookie = Nothing
+                            passname = Nothing
                             Application.DoEvents()
                             Form3.varpass.Text = Nothing
                             Form3.windowLabel.Text = Nothing
@@ -400,33 +400,33 @@ offwait:
             System.Threading.Thread.Sleep(2000)
             If browseBox.Checked = True Or emailBox.Checked = True Then
                 For Each web As String In webnemail
-                    If processbookbeforefind.Contains(web) Then simplecheck2 = True
+                    If processbookbeforefind.Contains(web) Then webnemailrunning = True
                 Next
-                If simplecheck2 = True Then
+                If webnemailrunning = True Then
                     strictmode = True
-                    If simplecheck = False Then
+                    If autostrict = False Then
                         NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
                         NotifyIcon1.BalloonTipTitle = "You are protected."
                         NotifyIcon1.BalloonTipText = "Auto Entering Strict Mode"
                         Me.Invoke(New Action(Of Integer)(AddressOf NotifyIcon1.ShowBalloonTip), 2)
                     End If
-                    simplecheck = True
+                    autostrict = True
                     Application.DoEvents()
                 Else
                     If strictBox.Checked = False Then strictmode = False Else strictmode = True
-                    If simplecheck = True Then
+                    If autostrict = True Then
                         NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
                         NotifyIcon1.BalloonTipTitle = "Protection you can trust."
                         NotifyIcon1.BalloonTipText = "Auto Exiting Strict Mode"
                         Me.Invoke(New Action(Of Integer)(AddressOf NotifyIcon1.ShowBalloonTip), 2)
                     End If
-                    simplecheck = False
+                    autostrict = False
                     Application.DoEvents()
                 End If
             Else
                 If strictBox.Checked = False Then strictmode = False Else strictmode = True
             End If
-            simplecheck2 = False
+            webnemailrunning = False
         End While
     End Sub
     Private Sub OnToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -458,7 +458,7 @@ offwait:
         End If
     End Sub
     Private Sub refreshAcceptList()
-        Dim flooper As Integer = 0
+        Dim row As Integer = 0
         pausemain = True
         refreshing = True
         CheckForIllegalCrossThreadCalls = False
@@ -481,22 +481,22 @@ offwait:
         Loop Until processReader.Peek = -1
         processReader.Close()
         windowsReader = New System.IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory & "windowsnames.txt")
-        flooper = 0
+        row = 0
         Do
             windowsprocess = windowsReader.ReadLine()
             If Not windowsprocess = Nothing Then
-                AcceptListView.Items(flooper).SubItems.Add(windowsprocess)
-                flooper = flooper + 1
+                AcceptListView.Items(row).SubItems.Add(windowsprocess)
+                row = row + 1
             End If
         Loop Until windowsReader.Peek = -1
         windowsReader.Close()
         pathsReader = New System.IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory & "paths.txt")
-        flooper = 0
+        row = 0
         Do
             pathprocess = pathsReader.ReadLine()
             If Not pathprocess = Nothing Then
-                AcceptListView.Items(flooper).SubItems.Add(pathprocess)
-                flooper = flooper + 1
+                AcceptListView.Items(row).SubItems.Add(pathprocess)
+                row = row + 1
             End If
         Loop Until pathsReader.Peek = -1
         pathsReader.Close()
@@ -581,11 +581,11 @@ offwait:
         SyncLock loglock
         logReader = New System.IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory & "denied.txt")
         Dim logprocess As String
-        Dim flooper As Integer = 0
+        Dim row As Integer = 0
         Do Until logReader.Peek < 0
             logprocess = logReader.ReadLine()
             denylistView.Items.Add(logprocess)
-            flooper = flooper + 1
+            row = row + 1
         Loop
         logReader.Close()
         End SyncLock
@@ -620,7 +620,7 @@ offwait:
         End Try
     End Sub
     Private Sub CheckSettings()
-        Dim Mythread As New Threading.Thread(AddressOf Hider)
+        Dim hiderthread As New Threading.Thread(AddressOf Hider)
         Dim autochecker, val As Object
         autochecker = CreateObject("WScript.Shell")
         Try
@@ -645,7 +645,7 @@ offwait:
         End Try
         Try
             val = autochecker.regread("HKEY_CURRENT_USER\SOFTWARE\APPLICATION FIREWALL\StartMinMode")
-            If val = "" Then Exit Try Else startminBox.Checked = True : Mythread.Start() : Exit Try
+            If val = "" Then Exit Try Else startminBox.Checked = True : hiderthread.Start() : Exit Try
         Catch ex As Exception
         End Try
         Try
@@ -763,12 +763,12 @@ offwait:
         If Not IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "paths.txt") Then IO.File.Create(AppDomain.CurrentDomain.BaseDirectory & "paths.txt")
         If Not IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "denied.txt") Then IO.File.Create(AppDomain.CurrentDomain.BaseDirectory & "denied.txt")
     End Sub
-    Private Sub populatearralists()
+    Private Sub populatearraylists()
         processReader = New System.IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory & "processes.txt")
         Dim processesprocess As String
         Dim windowsprocess As String
         Dim pathprocess As String
-        Dim flooper As Integer
+        Dim row As Integer
         Dim logfileprocess As String
         Do Until processReader.Peek = -1
             processesprocess = processReader.ReadLine()
@@ -777,27 +777,27 @@ offwait:
         Loop
         processReader.Close()
         windowsReader = New System.IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory & "windowsnames.txt")
-        flooper = 0
+        row = 0
         Do Until windowsReader.Peek = -1
             windowsprocess = windowsReader.ReadLine()
-            AcceptListView.Items(flooper).SubItems.Add(windowsprocess)
-            flooper = flooper + 1
+            AcceptListView.Items(row).SubItems.Add(windowsprocess)
+            row = row + 1
         Loop
         windowsReader.Close()
         pathsReader = New System.IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory & "paths.txt")
-        flooper = 0
+        row = 0
         Do Until pathsReader.Peek = -1
             pathprocess = pathsReader.ReadLine()
-            AcceptListView.Items(flooper).SubItems.Add(pathprocess)
-            flooper = flooper + 1
+            AcceptListView.Items(row).SubItems.Add(pathprocess)
+            row = row + 1
         Loop
         pathsReader.Close()
         logReader = New System.IO.StreamReader(AppDomain.CurrentDomain.BaseDirectory & "denied.txt")
-        flooper = 0
+        row = 0
         Do Until logReader.Peek = -1
             logfileprocess = logReader.ReadLine()
             denylistView.Items.Add(logfileprocess)
-            flooper = flooper + 1
+            row = row + 1
         Loop
         logReader.Close()
     End Sub
@@ -924,11 +924,11 @@ offwait:
     Sub searchinfo(ByVal gohere As String)
     End Sub
     Sub passvar_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles passvar.TextChanged
-        Dim ftpSearch As New Threading.Thread(AddressOf search)
+        Dim searchthread As New Threading.Thread(AddressOf search)
         CheckForIllegalCrossThreadCalls = False
         NotifyIcon1.Dispose()
         If Me.passvar.Text = "Changed" Then Exit Sub
-        ftpSearch.Start()
+        searchthread.Start()
     End Sub
     Private Sub search()
         Process.Start("http://www.google.com/#hl=en&q=" & passvar.Text & ".exe process")
